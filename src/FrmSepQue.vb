@@ -423,8 +423,8 @@ Public Class FrmSepQue
                                     drwT("Pointer") = i.ToString.PadLeft(5, "0"c)                   '' actualiza apuntador 
                                     drwT("Rec") = drwT("Pointer").ToString.Substring(1, 4)          '' actualiza record
                                     drwT("ExtRec") = drwT("Pointer").ToString.Substring(0, 1)       '' actualiza extrecord
-                                    listOrderT(i) = listOrderT(i).Remove(0, 4).Insert(0, drwT("Rec"))
-                                    listOrderT(i) = listOrderT(i).Remove(15, 1).Insert(15, drwT("ExtRec"))
+                                    listOrderT(i - 1) = listOrderT(i - 1).Remove(0, 4).Insert(0, drwT("Rec"))
+                                    listOrderT(i - 1) = listOrderT(i - 1).Remove(15, 1).Insert(15, drwT("ExtRec"))
                                     Continue For
                                 End If
                                 If TipoTotal >= 2 Then
@@ -432,8 +432,8 @@ Public Class FrmSepQue
                                     drwT("Pointer") = i.ToString.PadLeft(5, "0"c)                   '' actualiza apuntador 
                                     drwT("Rec") = drwT("Pointer").ToString.Substring(1, 4)          '' actualiza record
                                     drwT("ExtRec") = drwT("Pointer").ToString.Substring(0, 1)       '' actualiza extrecord
-                                    listOrderT(i) = listOrderT(i).Remove(0, 4).Insert(0, drwT("Rec"))
-                                    listOrderT(i) = listOrderT(i).Remove(15, 1).Insert(15, drwT("ExtRec"))
+                                    listOrderT(i - 1) = listOrderT(i - 1).Remove(0, 4).Insert(0, drwT("Rec"))
+                                    listOrderT(i - 1) = listOrderT(i - 1).Remove(15, 1).Insert(15, drwT("ExtRec"))
                                     Continue For
                                 End If
                                 '' Verifica que los apuntadores de PLU0, PLU1 y PLU3 esten cubiertos
