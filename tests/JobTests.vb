@@ -11,8 +11,9 @@ Public Class JobTests
     Private Const Order9 As String = "C:\SepQue\Order9.que"
     Private Const Order1 As String = "C:\SepQue\Order1.que"
 
-    Private Shared Function Amount(lbl As Label) As String
-        Return lbl.Text.Split(" "c).Last
+    ''' <summary>The amounts that Totales shows: Venta, IVA and Venta Total.</summary>
+    Private Shared Function Totals(frm As SepQueW.FrmSepQue) As String()
+        Return {frm.LblOrdVta, frm.LblOrdIva, frm.LblOrdTotalVta}.Select(Function(l) l.Text.Split(" "c).Last).ToArray
     End Function
 
     <Fact>
@@ -57,7 +58,7 @@ Public Class JobTests
         Assert.False(frm.DGVOrders.Columns("N").Visible)
         Assert.Equal(#3/15/2026#, frm.DTP1.Value)
         Assert.Equal("Crear BK03152026.ZIP", frm.ChkCrearBK.Text)
-        Assert.Equal({"180.00", "28.80", "208.80"}, {Amount(frm.LblOrdVta), Amount(frm.LblOrdIva), Amount(frm.LblOrdTotalVta)})
+        Assert.Equal({"180.00", "28.80", "208.80"}, Totals(frm))
         Assert.Contains("Order9", frm.LblOrdQue.Text)
     End Sub
 
@@ -82,7 +83,7 @@ Public Class JobTests
             Assert.Contains("00009" & vbTab & "00003" & vbTab & "00003", dlg.Texts.Single)
             Assert.Equal(5, CType(frm.DGVOrders.DataSource, DataTable).Rows.Count)
             Assert.Equal("5", frm.TxbTotalReg.Text)
-            Assert.Equal({"30.00", "4.80", "34.80"}, {Amount(frm.LblOrdVta), Amount(frm.LblOrdIva), Amount(frm.LblOrdTotalVta)})
+            Assert.Equal({"30.00", "4.80", "34.80"}, Totals(frm))
             Assert.Contains("Order1", frm.LblOrdQue.Text)
 
             ' FrmMsg shows the list of this run, not the first one.
@@ -148,10 +149,10 @@ Public Class JobTests
                            Rec(4, "1", amount:="99.00", void:="V"), Rec(5, "1", amount:="20.00", mark:="f"), Rec(6, "0", tax:="16.00")}
         Dim frm = OpenForm(QueFile(Order9, order9Lines), QueFile(Order1, {Header("031526"), Rec(2, "1", amount:="10.00"), Rec(3, "0", tax:="1.60")}))
         frm.Button1.PerformClick()
-        Assert.Equal({"100.00", "16.00", "116.00"}, {Amount(frm.LblOrdVta), Amount(frm.LblOrdIva), Amount(frm.LblOrdTotalVta)})
+        Assert.Equal({"100.00", "16.00", "116.00"}, Totals(frm))
         Assert.Contains("Order9", frm.LblOrdQue.Text)
         frm.BtnVta.PerformClick()
-        Assert.Equal({"10.00", "1.60", "11.60"}, {Amount(frm.LblOrdVta), Amount(frm.LblOrdIva), Amount(frm.LblOrdTotalVta)})
+        Assert.Equal({"10.00", "1.60", "11.60"}, Totals(frm))
         Assert.Contains("Order1", frm.LblOrdQue.Text)
     End Sub
 
