@@ -350,8 +350,8 @@ Public Class FrmSepQue
             ' timer label is not updated.
             If intInicial + intFinal <> 0 Then
                 If intInicial <= 1 Then intInicial = 2
-                ' Both values are 1-based line numbers in the file; the end is clamped to the line
-                ' count.
+                ' Both values are 1-based row numbers in the grid's pointer order; the end is
+                ' clamped to the line count.
                 If intFinal > listOrderSepQue.Count Then intFinal = listOrderSepQue.Count
 
                 TxbInicial.Text = intInicial
@@ -363,14 +363,16 @@ Public Class FrmSepQue
                 listRec.Add("Pntr    1stP    LstP")
                 ' RemoveAt followed by Insert keeps the count, so the written file has as many
                 ' lines as the blank list returned. Slot 0 gets the original header, and the
-                ' following slots get list indexes intInicial-1 through intFinal-1.
+                ' following slots get the lines of table rows intInicial-1 through intFinal-1,
+                ' found by their N, so each line stays with its row when the file is not in
+                ' pointer order.
                 listOrderT = GetListOrderBlank(intFinal + 2 - intInicial)                           '' Carga en la tabla temporal los registros que va a separar
                 listOrderT.RemoveAt(0)
                 listOrderT.Insert(0, listOrderSepQue(0))
                 Dim cOrderT As Integer = 1
                 For i As Integer = intInicial - 1 To intFinal - 1
                     listOrderT.RemoveAt(cOrderT)
-                    listOrderT.Insert(cOrderT, listOrderSepQue(i))
+                    listOrderT.Insert(cOrderT, listOrderSepQue(CInt(dtOrderSepQue.Rows(i)("N")) - 1))
                     cOrderT += 1
                 Next
                 ' Clone copies the columns only. The header row is imported first so it is row 0
@@ -457,9 +459,9 @@ Public Class FrmSepQue
                                     bolError = True
                                 End If
 
-                                ' The row's own old pointer, looked up to get its new record
-                                ' number.
-                                Dim strTemp As String = drwT("ExtRec") & drwT("Rec")
+                                ' The row's own old pointer, built as on load, looked up to get its
+                                ' new record number.
+                                Dim strTemp As String = (drwT("ExtRec") & drwT("Rec")).ToString.Trim.PadLeft(5, "0"c)
                                 If idxOrderSepQue.TryGetValue(strTemp, rwPlu) Then
                                     drwT("Rec") = rwPlu(0).ToString.Substring(1, 4)
                                     drwT("ExtRec") = rwPlu(0).ToString.Substring(0, 1)

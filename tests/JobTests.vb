@@ -92,6 +92,19 @@ Public Class JobTests
             frm.BtnSep.PerformClick()
             Assert.Contains("00003" & vbTab & "00002" & vbTab & "00002", dlg.Texts(1))
             Assert.DoesNotContain("00009", dlg.Texts(1))
+
+            ' In a file out of pointer order each record keeps its own line, and a blank ExtRec is found as "0".
+            Dim day = DayQue()
+            day(2) = day(2).Remove(15, 1).Insert(15, " ")
+            File.WriteAllLines(Order9, {day(0)}.Concat(day.Skip(5)).Concat(day.Skip(1).Take(4)).ToArray)
+            frm.TxbInicial.Text = "2"
+            frm.TxbFinal.Text = "5"
+            frm.BtnSep.PerformClick()
+            out = File.ReadAllLines(Order1)
+            Assert.Equal({"0002", "0003", "0004", "0005"}, out.Skip(1).Select(Function(l) l.Substring(0, 4)))
+            Assert.Equal("0", out(2).Substring(15, 1))
+            Assert.Equal(2, dlg.Texts.Count)
+            Assert.Equal({"150.00", "24.00", "174.00"}, Totals(frm))
         End Using
     End Sub
 
