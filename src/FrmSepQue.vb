@@ -557,8 +557,8 @@ Public Class FrmSepQue
 
     ''' <summary>
     ''' Totals a queue file. Lines with type "1" at position 9 add their amount to the sale, and
-    ''' lines with type "0" add their tax. A line too short for any Substring throws, and the Catch
-    ''' then leaves the labels unchanged.
+    ''' lines with type "0" add their tax. A line shorter than a record's 122 characters, such as the
+    ''' Ctrl-Z end-of-file line, is skipped.
     ''' </summary>
     Public Sub CalcVta(strFile As String)
         Dim sw As New Stopwatch
@@ -570,6 +570,7 @@ Public Class FrmSepQue
             Try
                 Dim strlines As String() = IO.File.ReadAllLines(strFile)
                 For Each s In strlines
+                    If s.Length < 122 Then Continue For
                     '' Calcula Venta  -----------------------------------------------------------------
                     If s.Substring(8, 1) = "1" Then
                         ' VB Or evaluates all three tests, so every type "1" line needs at least

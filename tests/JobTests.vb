@@ -157,11 +157,14 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Totales_LeaveOutVoidLinesNineCodesAndMarkedLines()
+    Public Sub Totales_LeaveOutVoidLinesNineCodesMarkedLinesAndTheEndOfFileLine()
         Dim order9Lines = {Header("031526"), Rec(2, "1", amount:="100.00"), Rec(3, "1", amount:="40.00", code:="90001"),
-                           Rec(4, "1", amount:="99.00", void:="V"), Rec(5, "1", amount:="20.00", mark:="f"), Rec(6, "0", tax:="16.00")}
+                           Rec(4, "1", amount:="99.00", void:="V"), Rec(5, "1", amount:="20.00", mark:="f"), Rec(6, "0", tax:="16.00"), ChrW(26)}
         Dim frm = OpenForm(QueFile(Order9, order9Lines), QueFile(Order1, {Header("031526"), Rec(2, "1", amount:="10.00"), Rec(3, "0", tax:="1.60")}))
-        frm.Button1.PerformClick()
+        Using dlg As New DialogCloser
+            frm.Button1.PerformClick()
+            Assert.Empty(dlg.Texts)
+        End Using
         Assert.Equal({"100.00", "16.00", "116.00"}, Totals(frm))
         Assert.Contains("Order9", frm.LblOrdQue.Text)
         frm.BtnVta.PerformClick()
