@@ -88,7 +88,7 @@ Public Class FrmSepQue
             If IO.File.Exists(mStrQueFile) Then
                 Try
                     listOrderSepQue.Clear()
-                    Dim strlines As String() = IO.File.ReadAllLines(mStrQueFile)
+                    Dim strlines As String() = IO.File.ReadAllLines(mStrQueFile, System.Text.Encoding.Default)
                     For Each strline In strlines
                         ' A line starting with character 26 (Ctrl-Z, the DOS end-of-file mark) is
                         ' not a record.
