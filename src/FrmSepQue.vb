@@ -452,7 +452,7 @@ Public Class FrmSepQue
 
                                 If idxOrderSepQue.TryGetValue(drwT("LastTransPointer"), rwPlu) Then
                                     drwT("LastTransPointer") = rwPlu(0)
-                                ElseIf Not drwT("LastTransPointer") = "     " Then
+                                ElseIf Not drwT("LastTransPointer") = "00000" AndAlso Not drwT("LastTransPointer") = "     " Then
                                     ' Entries are built from the current column values, so a link
                                     ' already remapped above shows its new value.
                                     If Not listRec.Contains(drwT("Pointer") & vbTab & drwT("1stTransPointer") & vbTab & drwT("LastTransPointer")) Then listRec.Add(drwT("Pointer") & vbTab & drwT("1stTransPointer") & vbTab & drwT("LastTransPointer"))
