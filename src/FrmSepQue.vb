@@ -498,8 +498,8 @@ Public Class FrmSepQue
 
                         Try
                             ' This overwrites the output file using Encoding.Default, the
-                            ' machine's ANSI code page. Errors while writing are swallowed by the
-                            ' Catch below.
+                            ' machine's ANSI code page. An error while writing is shown by the
+                            ' Catch below, and the totals are then shown as zero.
                             Dim sw1 As New IO.StreamWriter(mStrOrdSourceFile, False, System.Text.Encoding.Default)
                             For Each strItem As String In listOrderT                                ''Lee la lista separada y la va guardando en el archivo
                                 sw1.WriteLine(strItem)
@@ -521,7 +521,8 @@ Public Class FrmSepQue
                             End If
 
                         Catch ex As Exception
-
+                            MsgBox(ex.Message)
+                            bolError = True
                         End Try
 
                     End If
