@@ -23,7 +23,7 @@ Partial Class FrmSepQue
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FrmSepQue))
-        Me.DTP1 = New System.Windows.Forms.DateTimePicker()
+        Me.DtpVenta = New System.Windows.Forms.DateTimePicker()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.DGVOrders = New System.Windows.Forms.DataGridView()
         Me.GroupBox4 = New System.Windows.Forms.GroupBox()
@@ -47,7 +47,7 @@ Partial Class FrmSepQue
         Me.LblOrdIva = New System.Windows.Forms.Label()
         Me.LblOrdVta = New System.Windows.Forms.Label()
         Me.BtnVta = New System.Windows.Forms.Button()
-        Me.Button1 = New System.Windows.Forms.Button()
+        Me.BtnVtaOrder9 = New System.Windows.Forms.Button()
         Me.LblSepVta = New System.Windows.Forms.Label()
         Me.lblVer = New System.Windows.Forms.Label()
         Me.ChkCrearBK = New System.Windows.Forms.CheckBox()
@@ -59,13 +59,13 @@ Partial Class FrmSepQue
         Me.GroupBox3.SuspendLayout()
         Me.SuspendLayout()
         '
-        'DTP1
+        'DtpVenta
         '
-        Me.DTP1.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
-        Me.DTP1.Location = New System.Drawing.Point(571, 130)
-        Me.DTP1.Name = "DTP1"
-        Me.DTP1.Size = New System.Drawing.Size(81, 20)
-        Me.DTP1.TabIndex = 1
+        Me.DtpVenta.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
+        Me.DtpVenta.Location = New System.Drawing.Point(571, 130)
+        Me.DtpVenta.Name = "DtpVenta"
+        Me.DtpVenta.Size = New System.Drawing.Size(81, 20)
+        Me.DtpVenta.TabIndex = 1
         '
         'Label1
         '
@@ -235,7 +235,7 @@ Partial Class FrmSepQue
         Me.GroupBox3.Controls.Add(Me.LblOrdTotalVta)
         Me.GroupBox3.Controls.Add(Me.LblOrdIva)
         Me.GroupBox3.Controls.Add(Me.LblOrdVta)
-        Me.GroupBox3.Controls.Add(Me.Button1)
+        Me.GroupBox3.Controls.Add(Me.BtnVtaOrder9)
         Me.GroupBox3.Controls.Add(Me.BtnVta)
         Me.GroupBox3.Location = New System.Drawing.Point(465, 291)
         Me.GroupBox3.Name = "GroupBox3"
@@ -298,14 +298,14 @@ Partial Class FrmSepQue
         Me.BtnVta.Text = "Order1"
         Me.BtnVta.UseVisualStyleBackColor = True
         '
-        'Button1
+        'BtnVtaOrder9
         '
-        Me.Button1.Location = New System.Drawing.Point(22, 107)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(64, 22)
-        Me.Button1.TabIndex = 56
-        Me.Button1.Text = "Order9"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.BtnVtaOrder9.Location = New System.Drawing.Point(22, 107)
+        Me.BtnVtaOrder9.Name = "BtnVtaOrder9"
+        Me.BtnVtaOrder9.Size = New System.Drawing.Size(64, 22)
+        Me.BtnVtaOrder9.TabIndex = 56
+        Me.BtnVtaOrder9.Text = "Order9"
+        Me.BtnVtaOrder9.UseVisualStyleBackColor = True
         '
         'LblSepVta
         '
@@ -380,7 +380,7 @@ Partial Class FrmSepQue
         Me.Controls.Add(Me.GroupBox4)
         Me.Controls.Add(Me.DGVOrders)
         Me.Controls.Add(Me.Label1)
-        Me.Controls.Add(Me.DTP1)
+        Me.Controls.Add(Me.DtpVenta)
         Me.Font = New System.Drawing.Font("Consolas", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MaximizeBox = False
@@ -397,7 +397,7 @@ Partial Class FrmSepQue
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents DTP1 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents DtpVenta As System.Windows.Forms.DateTimePicker
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents DGVOrders As System.Windows.Forms.DataGridView
     Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
@@ -421,7 +421,7 @@ Partial Class FrmSepQue
     Friend WithEvents LblVta As System.Windows.Forms.Label
     Friend WithEvents LblOrdQue As System.Windows.Forms.Label
     Friend WithEvents BtnVta As System.Windows.Forms.Button
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents BtnVtaOrder9 As System.Windows.Forms.Button
     Friend WithEvents LblSepVta As System.Windows.Forms.Label
     Friend WithEvents lblVer As System.Windows.Forms.Label
     Friend WithEvents ChkCrearBK As System.Windows.Forms.CheckBox

@@ -35,11 +35,11 @@ Public Class FrmSepQue
         End If
     End Sub
 
-    Private Sub FrmMain_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub FrmSepQue_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         GetFileVersionInfo()            '' Muestra version de sistema
         GetResources()                  '' Obtiene los archivos ejecutables de resources
 
-        DTP1.Value = Date.Now
+        DtpVenta.Value = Date.Now
 
         For i = 0 To 9
             ' Trim drops the trailing zero of "Order0", so the list reads Order, Order1 ...
@@ -154,12 +154,12 @@ Public Class FrmSepQue
                         FormatoDgvOrder1(DGVOrders, Color.Yellow)
                         DGVOrders.DataSource = dtOrderSepQue
                         FormatoDgvOrder1(DGVOrders, Color.Yellow)
-                        '' Carga la fecha de la venta en el DTP1 y guarda el valor en formato MMDDYYYY en la variable strBKDate
+                        '' Carga la fecha de la venta en el DtpVenta y guarda el valor en formato MMDDYYYY en la variable strBKDate
                         Dim diadeVenta As String = GetOrdDat(listOrderSepQue(0), 41, 6)     '' Lee fecha de venta
                         ' The header holds the sale date at positions 41-46 as MMddyy, and the
-                        ' year is read as 20yy. When this changes DTP1, DTP1_ValueChanged runs,
+                        ' year is read as 20yy. When this changes DtpVenta, DtpVenta_ValueChanged runs,
                         ' and that handler is the only place strBKDate is set.
-                        DTP1.Value = New Date(CType("20" & diadeVenta.Substring(4, 2), Integer), CType(diadeVenta.Substring(0, 2), Integer), CType(diadeVenta.Substring(2, 2), Integer))
+                        DtpVenta.Value = New Date(CType("20" & diadeVenta.Substring(4, 2), Integer), CType(diadeVenta.Substring(0, 2), Integer), CType(diadeVenta.Substring(2, 2), Integer))
                     End If
                 Catch ex As Exception
                     MsgBox(ex.Message)
@@ -399,7 +399,7 @@ Public Class FrmSepQue
                     Dim i As Integer = 0                                                            '' cambiar fecha
 
                     '' escribir nueva fecha en el header
-                    Dim strDia As String = DTP1.Value.ToString("MMddyy")
+                    Dim strDia As String = DtpVenta.Value.ToString("MMddyy")
                     ' The header carries the date twice, at offsets 40 and 80, six characters
                     ' each. The line must be at least 86 characters long, or Remove throws outside
                     ' any Try.
@@ -410,13 +410,13 @@ Public Class FrmSepQue
                     For Each drwT As DataRow In dtOrderT.Rows
                         Try
                             If i <> 0 Then
-                                Dim TipoTotal As Integer
+                                Dim intTipo As Integer
                                 Dim x As Integer
                                 ' A Tipo that is not numeric, or is 2 or more, marks an account
                                 ' header, which only gets the next sequential pointer. Rows with
                                 ' Tipo 0 or 1 have their links remapped.
                                 If Integer.TryParse(drwT("Tipo").ToString.Trim, x) Then
-                                    TipoTotal = x
+                                    intTipo = x
                                 Else
                                     i = i + 1                                                       '' si es encabezado cuenta el incremento
                                     ' With i = 12, Pointer becomes "00012", Rec "0012" and ExtRec
@@ -429,7 +429,7 @@ Public Class FrmSepQue
                                     listOrderT(i - 1) = listOrderT(i - 1).Remove(15, 1).Insert(15, drwT("ExtRec"))
                                     Continue For
                                 End If
-                                If TipoTotal >= 2 Then
+                                If intTipo >= 2 Then
                                     i = i + 1                                                       '' si es encabezado cuenta el incremento
                                     drwT("Pointer") = i.ToString.PadLeft(5, "0"c)                   '' actualiza apuntador 
                                     drwT("Rec") = drwT("Pointer").ToString.Substring(1, 4)          '' actualiza record
@@ -552,7 +552,7 @@ Public Class FrmSepQue
 
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles BtnVta.Click
+    Private Sub BtnVta_Click(sender As Object, e As EventArgs) Handles BtnVta.Click
         CalcVta(mStrOrdSourceFile)
     End Sub
 
@@ -607,7 +607,7 @@ Public Class FrmSepQue
         LblVta.Text = (sw.ElapsedMilliseconds / 1000).ToString("##,##0.000")
     End Sub
 
-    Private Sub Button1_Click_1(sender As Object, e As EventArgs) Handles Button1.Click
+    Private Sub BtnVtaOrder9_Click(sender As Object, e As EventArgs) Handles BtnVtaOrder9.Click
         CalcVta(mStrQueFile)
     End Sub
 
@@ -620,8 +620,8 @@ Public Class FrmSepQue
     ''' <summary>
     ''' The zip name and the checkbox text follow the sale date.
     ''' </summary>
-    Private Sub DTP1_ValueChanged(sender As Object, e As EventArgs) Handles DTP1.ValueChanged
-        strBKDate = DTP1.Value.ToString("MMddyyyy")
+    Private Sub DtpVenta_ValueChanged(sender As Object, e As EventArgs) Handles DtpVenta.ValueChanged
+        strBKDate = DtpVenta.Value.ToString("MMddyyyy")
         ChkCrearBK.Text = "Crear BK" & strBKDate & ".ZIP"
     End Sub
 

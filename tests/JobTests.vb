@@ -56,7 +56,7 @@ Public Class JobTests
         Dim dt = CType(frm.DGVOrders.DataSource, DataTable)
         Assert.Equal(Enumerable.Range(1, 9).Select(Function(n) n.ToString("00000")), dt.Rows.Cast(Of DataRow).Select(Function(r) r("Pointer").ToString))
         Assert.False(frm.DGVOrders.Columns("N").Visible)
-        Assert.Equal(#3/15/2026#, frm.DTP1.Value)
+        Assert.Equal(#3/15/2026#, frm.DtpVenta.Value)
         Assert.Equal("Crear BK03152026.ZIP", frm.ChkCrearBK.Text)
         Assert.Equal({"180.00", "28.80", "208.80"}, Totals(frm))
         Assert.Contains("Order9", frm.LblOrdQue.Text)
@@ -66,7 +66,7 @@ Public Class JobTests
     Public Sub Separar_WritesOrder1WithNewDateNumbersAndLinksAndListsBrokenLinks()
         Dim frm = OpenForm(QueFile(Order9, DayQue()))
         frm.BtnLeeOrd.PerformClick()
-        frm.DTP1.Value = #4/20/2026#
+        frm.DtpVenta.Value = #4/20/2026#
         frm.TxbInicial.Text = "6"
         frm.TxbFinal.Text = "9"
         Using dlg As New DialogCloser
@@ -162,7 +162,7 @@ Public Class JobTests
                            Rec(4, "1", amount:="99.00", void:="V"), Rec(5, "1", amount:="20.00", mark:="f"), Rec(6, "0", tax:="16.00"), ChrW(26)}
         Dim frm = OpenForm(QueFile(Order9, order9Lines), QueFile(Order1, {Header("031526"), Rec(2, "1", amount:="10.00"), Rec(3, "0", tax:="1.60")}))
         Using dlg As New DialogCloser
-            frm.Button1.PerformClick()
+            frm.BtnVtaOrder9.PerformClick()
             Assert.Empty(dlg.Texts)
         End Using
         Assert.Equal({"100.00", "16.00", "116.00"}, Totals(frm))
