@@ -61,9 +61,7 @@ Public Class FrmSepQue
 
     Public Sub CargaOrderQuePosB(Optional intR As Integer = 0)
         '' Carga archivo que, muestra el tiempo que tomo cargar el archivo; y calcula los totales del archivo que
-        Dim sw As New Stopwatch
-
-        sw = Stopwatch.StartNew()
+        Dim sw As Stopwatch = Stopwatch.StartNew()
 
         ' The current control values are saved before every load.
         GuardaSettingsDat()
@@ -119,7 +117,7 @@ Public Class FrmSepQue
                             ' count from 1, and the write-back offsets in SeparaVenta are each one
                             ' less.
                             Dim strPtr As String = GetOrdDat(strItem, 16, 1) & GetOrdDat(strItem, 1, 4)
-                            strPtr = strPtr.ToString.Trim
+                            strPtr = strPtr.Trim
                             strPtr = strPtr.PadLeft(5, "0"c)
                             row("Pointer") = strPtr
                             row("Rec") = GetOrdDat(strItem, 1, 4)
@@ -182,7 +180,7 @@ Public Class FrmSepQue
             Try
                 Dim strLines = IO.File.ReadAllLines(strDatFile)
                 ' An empty first line falls back to this machine's host name.
-                If strLines(0) = String.Empty Then strLines(0) = System.Net.Dns.GetHostName().ToString()
+                If strLines(0) = String.Empty Then strLines(0) = System.Net.Dns.GetHostName()
 
                 strServerName = strLines(0)
                 ' CheckState values are 0 for unchecked, 1 for checked and 2 for indeterminate.
@@ -221,7 +219,7 @@ Public Class FrmSepQue
 
                 Dim strLines = IO.File.ReadAllLines(strDatFile)
 
-                If strLines(0) = String.Empty Then strLines(0) = System.Net.Dns.GetHostName().ToString()
+                If strLines(0) = String.Empty Then strLines(0) = System.Net.Dns.GetHostName()
                 strServerName = strLines(0)
                 ChkLocal.CheckState = CInt(strLines(1))
                 CboOrder.Text = strLines(2)
@@ -333,8 +331,7 @@ Public Class FrmSepQue
         CargaOrderQuePosB()
         bolV = True
 
-        Dim sw As New Stopwatch                                                                     '' Inicia contador de tiempo empleado en la separacion
-        sw = Stopwatch.StartNew()
+        Dim sw As Stopwatch = Stopwatch.StartNew()                                                 '' Inicia contador de tiempo empleado en la separacion
 
         If listOrderSepQue.Count <> 0 Then
             bolError = False
@@ -411,13 +408,10 @@ Public Class FrmSepQue
                         Try
                             If i <> 0 Then
                                 Dim intTipo As Integer
-                                Dim x As Integer
                                 ' A Tipo that is not numeric, or is 2 or more, marks an account
                                 ' header, which only gets the next sequential pointer. Rows with
                                 ' Tipo 0 or 1 have their links remapped.
-                                If Integer.TryParse(drwT("Tipo").ToString.Trim, x) Then
-                                    intTipo = x
-                                Else
+                                If Not Integer.TryParse(drwT("Tipo").ToString.Trim, intTipo) Then
                                     i = i + 1                                                       '' si es encabezado cuenta el incremento
                                     ' With i = 12, Pointer becomes "00012", Rec "0012" and ExtRec
                                     ' "0". Rec goes back to offsets 0-3 of the line and ExtRec to
@@ -461,8 +455,7 @@ Public Class FrmSepQue
 
                                 ' The row's own old pointer, built as on load, looked up to get its
                                 ' new record number.
-                                Dim strTemp As String = (drwT("ExtRec") & drwT("Rec")).ToString.Trim.PadLeft(5, "0"c)
-                                If idxOrderSepQue.TryGetValue(strTemp, rwPlu) Then
+                                If idxOrderSepQue.TryGetValue((drwT("ExtRec") & drwT("Rec")).ToString.Trim.PadLeft(5, "0"c), rwPlu) Then
                                     drwT("Rec") = rwPlu(0).ToString.Substring(1, 4)
                                     drwT("ExtRec") = rwPlu(0).ToString.Substring(0, 1)
                                 Else
@@ -471,7 +464,7 @@ Public Class FrmSepQue
                                 End If
                                 ' Pointer is rebuilt from the new ExtRec and Rec so it matches
                                 ' what is written to the line.
-                                drwT("Pointer") = (drwT("ExtRec").ToString.Trim & drwT("Rec").ToString.Trim).ToString.PadLeft(5, "0"c)
+                                drwT("Pointer") = (drwT("ExtRec").ToString.Trim & drwT("Rec").ToString.Trim).PadLeft(5, "0"c)
                                 listOrderT(i) = listOrderT(i).Remove(0, 4).Insert(0, drwT("Rec"))
                                 listOrderT(i) = listOrderT(i).Remove(15, 1).Insert(15, drwT("ExtRec"))
                                 ' Offsets 111 and 116 are the positions 112 and 117 read on load.
@@ -562,8 +555,7 @@ Public Class FrmSepQue
     ''' Ctrl-Z end-of-file line, is skipped.
     ''' </summary>
     Public Sub CalcVta(strFile As String)
-        Dim sw As New Stopwatch
-        sw = Stopwatch.StartNew()
+        Dim sw As Stopwatch = Stopwatch.StartNew()
 
         Dim decVta As Decimal = 0
         Dim decIVA As Decimal = 0
